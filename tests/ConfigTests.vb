@@ -38,8 +38,8 @@ Public Class ConfigTests
         Dim config As New nConfig()
         config.Load()
         config.LastLogin = "alice"
-        config.ServerName = "\\srv\"
-        config.ShareName = "/data/"
+        config.ServerName = "\\srv/"
+        config.ShareName = "/da\ta\"
         config.UseWindowsLogin = True
         config.Save()
         Dim loaded As New nConfig()
