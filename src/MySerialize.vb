@@ -10,13 +10,15 @@ Public Class MySerialize
     ''' Nothing. An existing file is overwritten.
     ''' </summary>
     Public Shared Sub SerializeObject(ByVal filename As String, ByRef obj As Object)
+        Dim writer As New System.IO.StreamWriter(filename)
         Try
-            Dim writer As New System.IO.StreamWriter(filename)
             Dim x As New System.Xml.Serialization.XmlSerializer(obj.GetType)
             x.Serialize(writer, obj)
             writer.Close()
         Catch e As Exception
             Throw e
+        Finally
+            writer.Close()
         End Try
     End Sub
     ''' <summary>
@@ -41,25 +43,29 @@ Public Class MySerialize
 
 #Region "binary"
     Public Shared Sub DeserializeObjectBinary(ByVal filename As String, ByRef obj As Object)
+        ' FileShare.None means no other handle can open the file until it is closed.
+        Dim fs As New System.IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
         Try
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            ' FileShare.None means no other handle can open the file until it is closed.
-            Dim fs As New System.IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None)
             obj = bf.Deserialize(fs)
             fs.Close()
         Catch e As Exception
             Throw e
+        Finally
+            fs.Close()
         End Try
     End Sub
 
     Public Shared Sub SerializeObjectBinary(ByVal filename As String, ByRef obj As Object)
+        Dim fs As New System.IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
         Try
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim fs As New System.IO.FileStream(filename, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
             bf.Serialize(fs, obj)
             fs.Close()
         Catch e As Exception
             Throw e
+        Finally
+            fs.Close()
         End Try
     End Sub
 #End Region

@@ -1,5 +1,6 @@
 Imports System.Collections.Generic
 Imports System.IO
+Imports System.Runtime.Serialization
 Imports Xunit
 
 Public Class MySerializeTests
@@ -8,6 +9,9 @@ Public Class MySerializeTests
     <Fact>
     Public Sub XmlOverwritesByRuntimeTypeAndReadsNewObject()
         Dim filename = Path.GetTempFileName()
+        ' A type that XmlSerializer refuses must not leave the file open.
+        Dim unserializable As Object = New Dictionary(Of String, String)
+        Assert.Throws(Of NotSupportedException)(Sub() MySerialize.SerializeObject(filename, unserializable))
         File.WriteAllText(filename, New String("x"c, 4096))
         Dim written As Object = New List(Of String) From {"a", "b"}
         MySerialize.SerializeObject(filename, written)
@@ -24,8 +28,12 @@ Public Class MySerializeTests
     Public Sub BinaryRoundTripsAList()
         Dim filename = Path.GetTempFileName()
         Dim written As Object = New List(Of String) From {"a", "b"}
-        MySerialize.SerializeObjectBinary(filename, written)
         Dim read As Object = Nothing
+        ' A failed write, then a failed read of the truncated file, must each release the file.
+        Dim unserializable As Object = New List(Of Object) From {New System.Diagnostics.Stopwatch()}
+        Assert.Throws(Of SerializationException)(Sub() MySerialize.SerializeObjectBinary(filename, unserializable))
+        Assert.Throws(Of SerializationException)(Sub() MySerialize.DeserializeObjectBinary(filename, read))
+        MySerialize.SerializeObjectBinary(filename, written)
         MySerialize.DeserializeObjectBinary(filename, read)
         Assert.Equal(New List(Of String) From {"a", "b"}, CType(read, List(Of String)))
         Assert.Throws(Of FileNotFoundException)(Sub() MySerialize.DeserializeObjectBinary(missing, read))
