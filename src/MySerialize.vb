@@ -14,7 +14,6 @@ Public Class MySerialize
         Try
             Dim x As New System.Xml.Serialization.XmlSerializer(obj.GetType)
             x.Serialize(writer, obj)
-            writer.Close()
         Catch e As Exception
             Throw e
         Finally
@@ -30,9 +29,6 @@ Public Class MySerialize
         Try
             Dim x As New System.Xml.Serialization.XmlSerializer(obj.GetType)
             obj = x.Deserialize(reader)
-
-            reader.Close()
-            Return
         Catch e As Exception
             Throw e
         Finally
@@ -48,7 +44,6 @@ Public Class MySerialize
         Try
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             obj = bf.Deserialize(fs)
-            fs.Close()
         Catch e As Exception
             Throw e
         Finally
@@ -61,7 +56,6 @@ Public Class MySerialize
         Try
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             bf.Serialize(fs, obj)
-            fs.Close()
         Catch e As Exception
             Throw e
         Finally
