@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' Values match the Win32 RESOURCETYPE constants. The UInteger base lets Unknown hold all 32 bits.
 ''' </summary>
